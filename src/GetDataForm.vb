@@ -7,9 +7,8 @@ Public Class GetDataForm
     Dim GetDataThread As Thread
     Dim SP37Com As SP37Communicate
     Private Sub GetDataForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The loop thread writes label text and button images directly; with this check off,
-        ' Windows Forms does not throw when those writes come from a thread other than the one
-        ' that owns the controls.
+        ' The loop thread reads the counter labels directly and hands its writes to this form's
+        ' thread with Invoke; with this check off, Windows Forms does not throw on those reads.
         Control.CheckForIllegalCrossThreadCalls = False
         Me.Icon = My.Resources.getdataIco
         MyForm.FormInit(Me)
@@ -127,8 +126,8 @@ Public Class GetDataForm
         ' Clear resets them to 0.
         rightNum = CUInt(Val(ReceivedNumLabel.Text))
         errorNum = CUInt(Val(ErrorNumLabel.Text))
-        GetDataButtun.Image = My.Resources.StopRun
-        ResourcesOperate(False)
+        Me.Invoke(Sub() GetDataButtun.Image = My.Resources.StopRun)
+        Me.Invoke(Sub() ResourcesOperate(False))
         MyTextBox.TextBoxAddLine(Log, "循环获取数据...")
         While GlobalVal.GetDataThreadContinue
             ' This result is replaced by the ID read before it is looked at, so a failed mode
@@ -136,12 +135,12 @@ Public Class GetDataForm
             getDataStatus = SP37Com.SP37SendCmd2Slave(SP37CmdMode.Switch_Download_Mode)
             getDataStatus = SP37Com.SP37SendCmd2Slave(SP37CmdMode.GetChipID, dataBuf, cmd)
             If getDataStatus Then
-                ChipIDAddToLabel(getDataStatus, dataBuf)
+                Me.Invoke(Sub() ChipIDAddToLabel(getDataStatus, dataBuf))
                 ' Each of the five reads counts on its own, so one pass always adds 5 to the sum
                 ' of both counters.
                 rightNum = rightNum + 1
             Else
-                ChipIDAddToLabel(getDataStatus, dataBuf)
+                Me.Invoke(Sub() ChipIDAddToLabel(getDataStatus, dataBuf))
                 errorNum = errorNum + 1
             End If
             getDataStatus = SP37Com.SP37SendCmd2Slave(SP37CmdMode.GetPressureData, dataBuf, cmd)
@@ -152,10 +151,10 @@ Public Class GetDataForm
                 PressureKpa = SP37DataConver.SP37ConverPressureToKpa(dataBuf)
                 PressurePsi = SP37DataConver.SP37ConverPressureToPsi(PressureKpa)
                 PressureBar = SP37DataConver.SP37ConverPressureToBar(PressureKpa)
-                PressureAddToLabel(getDataStatus, PressureKpa, PressurePsi, PressureBar)
+                Me.Invoke(Sub() PressureAddToLabel(getDataStatus, PressureKpa, PressurePsi, PressureBar))
                 rightNum = rightNum + 1
             Else
-                PressureAddToLabel(getDataStatus, Nothing, Nothing, Nothing)
+                Me.Invoke(Sub() PressureAddToLabel(getDataStatus, Nothing, Nothing, Nothing))
                 errorNum = errorNum + 1
             End If
             getDataStatus = SP37Com.SP37SendCmd2Slave(SP37CmdMode.GetTemperatureData, dataBuf, cmd)
@@ -164,20 +163,20 @@ Public Class GetDataForm
                 Dim TemperatureF As Double
                 TemperatureC = SP37DataConver.SP37ConverTemperatureToC(dataBuf)
                 TemperatureF = SP37DataConver.SP37ConverTemperatureToF(TemperatureC)
-                TemperatureAddToLabel(getDataStatus, TemperatureC, TemperatureF)
+                Me.Invoke(Sub() TemperatureAddToLabel(getDataStatus, TemperatureC, TemperatureF))
                 rightNum = rightNum + 1
             Else
-                TemperatureAddToLabel(getDataStatus, Nothing, Nothing)
+                Me.Invoke(Sub() TemperatureAddToLabel(getDataStatus, Nothing, Nothing))
                 errorNum = errorNum + 1
             End If
             getDataStatus = SP37Com.SP37SendCmd2Slave(SP37CmdMode.GetAccelerateData, dataBuf, cmd)
             If getDataStatus Then
                 Dim accelerationG As Double
                 accelerationG = SP37DataConver.SP37ConverAccelerationToG(dataBuf)
-                AccelerationAddToLabel(getDataStatus, accelerationG)
+                Me.Invoke(Sub() AccelerationAddToLabel(getDataStatus, accelerationG))
                 rightNum = rightNum + 1
             Else
-                AccelerationAddToLabel(getDataStatus, Nothing)
+                Me.Invoke(Sub() AccelerationAddToLabel(getDataStatus, Nothing))
                 errorNum = errorNum + 1
             End If
             getDataStatus = SP37Com.SP37SendCmd2Slave(SP37CmdMode.GetvoltageData, dataBuf, cmd)
@@ -186,17 +185,17 @@ Public Class GetDataForm
                 Dim voltageV As Double
                 voltageMv = SP37DataConver.SP37ConverVoltageToMv(dataBuf)
                 voltageV = SP37DataConver.SP37ConverVoltageToV(voltageMv)
-                VoltageAddToLabel(getDataStatus, voltageMv, voltageV)
+                Me.Invoke(Sub() VoltageAddToLabel(getDataStatus, voltageMv, voltageV))
                 rightNum = rightNum + 1
             Else
-                VoltageAddToLabel(getDataStatus, Nothing, Nothing)
+                Me.Invoke(Sub() VoltageAddToLabel(getDataStatus, Nothing, Nothing))
                 errorNum = errorNum + 1
             End If
-            RightNumAddToLabel(rightNum)
-            ErrorNumAddToLabel(errorNum)
+            Me.Invoke(Sub() RightNumAddToLabel(rightNum))
+            Me.Invoke(Sub() ErrorNumAddToLabel(errorNum))
         End While
-        GetDataButtun.Image = My.Resources.startGetData
-        ResourcesOperate(True)
+        Me.Invoke(Sub() GetDataButtun.Image = My.Resources.startGetData)
+        Me.Invoke(Sub() ResourcesOperate(True))
         MyTextBox.TextBoxAddLine(Log, "结束...")
         ' The commands inside the loop are sent without Log, so only this final switch writes to
         ' the log.
