@@ -52,7 +52,7 @@ Public Class SP37Communicate
         Dim addrDec As UInteger
         Dim reply() As Byte = Nothing
         If Not SP37Protocol.SP37AddrCheckAndAline(addrStr, addrDec) Then
-            SP37Log(log, SP37ReturnStatusStr(SP37CmdName(mode), False) & ": 地址错误 " & addrStr)
+            SP37LogError(log, mode, "地址错误 " & addrStr)
             Return False
         End If
         If Not SP37Transfer(mode, New Byte() {CByte(addrDec >> 8), CByte(addrDec And &HFF)}, reply, log) Then
@@ -60,7 +60,7 @@ Public Class SP37Communicate
         End If
         lineAddr = CUShort(reply(4)) * 256 + reply(5)
         If lineAddr <> addrDec Then
-            SP37Log(log, SP37ReturnStatusStr(SP37CmdName(mode), False) & ": 应答地址错误 " & Format(lineAddr, "X4"))
+            SP37LogError(log, mode, "应答地址错误 " & Format(lineAddr, "X4"))
             Return False
         End If
         Array.Copy(reply, 6, dataBuf, 0, SP37Protocol.SP37_LINE_BYTES)
@@ -111,7 +111,7 @@ Public Class SP37Communicate
             errStr = ex.Message
         End Try
         If errStr <> "" Then
-            SP37Log(log, SP37ReturnStatusStr(SP37CmdName(mode), False) & ": " & errStr)
+            SP37LogError(log, mode, errStr)
             Return False
         End If
         Return True
@@ -130,6 +130,11 @@ Public Class SP37Communicate
         If log IsNot Nothing Then
             MyTextBox.TextBoxAddLine(log, str)
         End If
+    End Sub
+
+    '失败日志，例如 "获取芯片ID失败: 无应答"
+    Private Sub SP37LogError(ByVal log As TextBox, ByVal mode As SP37CmdMode, ByVal errStr As String)
+        SP37Log(log, SP37ReturnStatusStr(SP37CmdName(mode), False) & ": " & errStr)
     End Sub
 
     Private Function SP37CmdName(ByVal mode As SP37CmdMode) As String
