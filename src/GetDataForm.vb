@@ -7,8 +7,8 @@ Public Class GetDataForm
     Dim GetDataThread As Thread
     Dim SP37Com As SP37Communicate
     Private Sub GetDataForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The loop thread reads the counter labels directly and hands its writes to this form's
-        ' thread with Invoke; with this check off, Windows Forms does not throw on those reads.
+        ' The loop thread hands its reads and writes of this form's controls to this form's thread
+        ' with Invoke, so this check has nothing left to catch.
         Control.CheckForIllegalCrossThreadCalls = False
         Me.Icon = My.Resources.getdataIco
         MyForm.FormInit(Me)
@@ -124,8 +124,8 @@ Public Class GetDataForm
         getDataStatus = False
         ' The counters resume from the label text, so a new loop adds to the previous totals until
         ' Clear resets them to 0.
-        rightNum = CUInt(Val(ReceivedNumLabel.Text))
-        errorNum = CUInt(Val(ErrorNumLabel.Text))
+        rightNum = CUInt(Val(Me.Invoke(Function() ReceivedNumLabel.Text)))
+        errorNum = CUInt(Val(Me.Invoke(Function() ErrorNumLabel.Text)))
         Me.Invoke(Sub() GetDataButtun.Image = My.Resources.StopRun)
         Me.Invoke(Sub() ResourcesOperate(False))
         MyTextBox.TextBoxAddLine(Log, "循环获取数据...")
