@@ -28,7 +28,10 @@ Public Class GetDataForm
     Private Sub GetDataButtun_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetDataButtun.Click
         ' One button does three things. With the box ticked and no loop running it starts the
         ' loop. While the loop runs it stops it. Otherwise it does a single pass of reads on this
-        ' thread.
+        ' thread. While a stopped loop's thread still finishes its last pass, a click does nothing.
+        If GlobalVal.GetDataThreadContinue = False AndAlso GetDataThread IsNot Nothing AndAlso GetDataThread.IsAlive Then
+            Exit Sub
+        End If
         If ReGetDataCheckBox.Checked = True And GlobalVal.GetDataThreadContinue = False Then
             GetDataThread = New Thread(AddressOf GetDataThreadHandler)
             ' The flag is set before Start so the While test in the thread sees True on its first
@@ -405,9 +408,9 @@ Public Class GetDataForm
         AddrTextBox.Enabled = status
     End Sub
     Private Sub GetDataForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Closing is refused while the loop flag is set, because the thread keeps writing to this
-        ' form's controls until it sees the flag cleared.
-        If GlobalVal.GetDataThreadContinue Then
+        ' Closing is refused while the loop thread runs, a stopped loop's last pass included,
+        ' because the thread writes to this form's controls until it ends.
+        If GlobalVal.GetDataThreadContinue Or (GetDataThread IsNot Nothing AndAlso GetDataThread.IsAlive) Then
             MyMsgBox.MsgBoxInformation("正在获取芯片数据,", "请停止后再尝试关闭!")
             e.Cancel = True
         End If

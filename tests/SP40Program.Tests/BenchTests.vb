@@ -63,6 +63,9 @@ Public Class BenchTests
         Assert.AreEqual({"提示"}, Answering(Sub() getData.Close()))
         Assert.IsTrue(getData.Visible)
         getData.GetDataButtun.PerformClick()
+        ' Until the stopped loop's last pass ends, a click starts no second loop and closing is refused.
+        getData.GetDataButtun.PerformClick()
+        Assert.AreEqual({"提示"}, Answering(Sub() getData.Close()))
         WaitFor(Function() getData.ReGetDataCheckBox.Enabled)
         Dim received As String = getData.ReceivedNumLabel.Text
         WaitFor(Function() getData.Log.Text.Contains("切换正常模式成功"))
