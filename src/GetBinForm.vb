@@ -57,9 +57,10 @@ Public Class GetBinForm
         For recvline = 0 To Me.HexFileListView.Items.Count - 1
             returnBoolValue = changeToBinarycmd.SP37ReadLineDataFromSlave(SP37CmdMode.GetBinLineData, _
                               Me.HexFileListView.Items(recvline).SubItems(1).Text, lineDataBuf, lineBufAddr, Me.GetBinLog)
-            ' Stops at the first failed row: later rows keep their reset state and the normal-mode
-            ' command below is not sent.
+            ' Stops at the first failed row: later rows keep their reset state, and the chip is
+            ' switched back to normal mode.
             If returnBoolValue = False Then  ''  判断返回值是否正确
+                changeToBinarycmd.SP37SendCmd2Slave(SP37CmdMode.Switch_Normal_Mode, Me.GetBinLog)
                 Exit Sub
             End If
             '将数据字符串进行转换

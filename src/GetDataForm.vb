@@ -230,8 +230,9 @@ Public Class GetDataForm
             SP37Com.SP37ShowSwitchDownloadModeErr()
         End If
         getdataStatus = SP37Com.SP37ReadLineDataFromSlave(SP37CmdMode.GetBinLineData, addr, dataBuf, cmd, Log)
-        ' A failed read returns here, before the Switch_Normal_Mode command below is sent.
+        ' A failed read also switches the chip back to normal mode before it returns.
         If getdataStatus = False Then
+            SP37Com.SP37SendCmd2Slave(SP37CmdMode.Switch_Normal_Mode, Log)
             Exit Sub
         Else
             LineData2Label(addr, dataBuf)
