@@ -2,7 +2,7 @@ Imports System.IO
 Imports SP40_Program.My
 
 ''' <summary>
-''' The jobs as a user runs them: the program's own forms and USART1 on the stand-in board's port
+''' The program used as a user uses it: its own forms and USART1 on the stand-in board's port
 ''' (stubs/board.sh), each button's handler run by a click.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -33,14 +33,14 @@ Public Class BenchTests
     End Sub
 
     <Test, Order(1)>
-    Public Sub Job1_StartOpensPortAndGetData()
+    Public Sub StartOpensPortAndGetData()
         Assert.IsTrue(MyProject.Forms.Main.USART1.IsOpen)
         Assert.AreEqual("关闭串口", MyProject.Forms.Main.OpenPortButton.Text)
         Assert.IsTrue(getData.Visible)
     End Sub
 
     <Test, Order(2)>
-    Public Sub Job2_SingleReadShowsEveryValue()
+    Public Sub SingleReadShowsEveryValue()
         getData.ReGetDataCheckBox.Checked = False
         getData.GetDataButtun.PerformClick()
         Assert.AreEqual({"12345678", "ABCD", "250.5000kPa", "36.3319Psi", "2.50500Bar", "25.000℃", "77.000℉", "01.5000g", "3000.000mV", "3.000V"}, _
@@ -54,7 +54,7 @@ Public Class BenchTests
     End Sub
 
     <Test, Order(3)>
-    Public Sub Job3_LoopReadCountsUntilStoppedAndRefusesClose()
+    Public Sub LoopReadCountsUntilStoppedAndRefusesClose()
         getData.CleanBufButton.PerformClick()
         getData.ReGetDataCheckBox.Checked = True
         getData.GetDataButtun.PerformClick()
@@ -76,7 +76,7 @@ Public Class BenchTests
     End Sub
 
     <Test, Order(4)>
-    Public Sub Job4_DumpAlignsTheAddressAndShowsFourRows()
+    Public Sub DumpAlignsTheAddressAndShowsFourRows()
         getData.AddrTextBox.Text = "c013"
         getData.GetBinLineDataButton.PerformClick()
         Assert.AreEqual("C000", getData.AddrTextBox.Text)
@@ -86,7 +86,7 @@ Public Class BenchTests
     End Sub
 
     <Test, Order(5)>
-    Public Sub Job4_BadAddressIsLoggedAndNothingSent()
+    Public Sub BadDumpAddressIsLoggedAndNothingSent()
         getData.Log.Clear()
         getData.AddrTextBox.Text = "C0G0"
         getData.GetBinLineDataButton.PerformClick()
@@ -95,7 +95,7 @@ Public Class BenchTests
     End Sub
 
     <Test, Order(6)>
-    Public Sub Job5_ClearResetsEverything()
+    Public Sub ClearResetsEverything()
         getData.GetDataButtun.PerformClick()
         getData.AddrTextBox.Text = "1234"
         getData.GetBinLineDataButton.PerformClick()
@@ -110,7 +110,7 @@ Public Class BenchTests
     End Sub
 
     <Test, Order(7)>
-    Public Sub Job6To9_GetBinReadsSavesAndClears()
+    Public Sub GetBinReadsSavesAndClears()
         getData.GetBinDataButton.PerformClick()
         Dim getBin As GetBinForm = MyProject.Forms.GetBinForm
         Dim rows As ListView.ListViewItemCollection = getBin.HexFileListView.Items

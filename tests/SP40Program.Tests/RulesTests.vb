@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules the jobs rest on: the address check, the reply frame check, the raw value layout and
+''' The rules the reads rest on: the address check, the reply frame check, the raw value layout and
 ''' the row text of GetBin.
 ''' </summary>
 <TestFixture>
