@@ -93,13 +93,13 @@ Public Class GetBinForm
             Dim fName As String = Me.SaveFileDialog1.FileName
             Dim dataFileStream As New FileStream(fName, FileMode.Create, FileAccess.Write)
             Dim dataWriter As New BinaryWriter(dataFileStream)
-            ' Rows start at byte 47104 and take 32 bytes each, so row 2 starts at 47168.
-            dataFileStream.Position = 47104
+            ' Each row goes at its own chip address: rows start at byte B800H and take 32 bytes each.
+            dataFileStream.Position = MyListView.LINE_START_ADDR
             For i As UShort = 0 To Me.HexFileListView.Items.Count - 1
                 ' Only the first 32 of the 33 elements are written.
                 Dim bufByteArray(32) As Byte
                 StrChangeToLine32BytesData(Me.HexFileListView.Items(i).SubItems(2).Text, bufByteArray) ' 转换每行的表值
-                dataWriter.Write(bufByteArray, 0, 32)
+                dataWriter.Write(bufByteArray, 0, SP37Protocol.SP37_LINE_BYTES)
                 dataWriter.Flush()
             Next i
             dataWriter.Close()

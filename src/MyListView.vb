@@ -1,6 +1,6 @@
 Module MyListView
     ' GetBin 读取的芯片范围：B800H 到 BFFFH，每行32字节，共64行
-    Private Const LINE_START_ADDR As UInteger = &HB800
+    Public Const LINE_START_ADDR As UInteger = &HB800
     Private Const LINE_NUM As Integer = 64
 
     '----------------------------------------------------------------------
@@ -16,7 +16,7 @@ Module MyListView
         listView.Columns.Add("地址", 50)
         listView.Columns.Add("数据", 620)
         For i As Integer = 0 To LINE_NUM - 1
-            listView.Items.Add(New ListViewItem(New String() {"", Format(LINE_START_ADDR + i * 32, "X4"), ""}))
+            listView.Items.Add(New ListViewItem(New String() {"", Format(LINE_START_ADDR + i * SP37Protocol.SP37_LINE_BYTES, "X4"), ""}))
         Next
     End Sub
 
