@@ -58,7 +58,7 @@ Public Class SP37Communicate
         If Not SP37Transfer(mode, New Byte() {CByte(addrDec >> 8), CByte(addrDec And &HFF)}, reply, log) Then
             Return False
         End If
-        lineAddr = CUShort(reply(4)) * 256 + reply(5)
+        lineAddr = reply(4) * 256 + reply(5)
         If lineAddr <> addrDec Then
             SP37LogError(log, mode, "应答地址错误 " & Format(lineAddr, "X4"))
             Return False

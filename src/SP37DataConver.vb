@@ -7,7 +7,7 @@ Module SP37DataConver
     '功能：      气压原始数据(无符号, 1/16 kPa)转换为 kPa
     '入口参数：  dataBuf   ——应答数据，从下标0开始
     Public Function SP37ConverPressureToKpa(ByVal dataBuf() As Byte) As Double
-        Return (CInt(dataBuf(0)) * 256 + dataBuf(1)) / 16
+        Return (dataBuf(0) * 256 + dataBuf(1)) / 16
     End Function
 
     Public Function SP37ConverPressureToPsi(ByVal pressureKpa As Double) As Double
@@ -40,7 +40,7 @@ Module SP37DataConver
     '函数名：    SP37ConverVoltageToMv
     '功能：      电池电压原始数据(无符号, 1 mV)转换为 mV
     Public Function SP37ConverVoltageToMv(ByVal dataBuf() As Byte) As Double
-        Return CInt(dataBuf(0)) * 256 + dataBuf(1)
+        Return dataBuf(0) * 256 + dataBuf(1)
     End Function
 
     Public Function SP37ConverVoltageToV(ByVal voltageMv As Double) As Double
@@ -49,7 +49,7 @@ Module SP37DataConver
 
     '高字节在前的有符号16位数
     Private Function SP37ConverSigned16(ByVal dataBuf() As Byte) As Integer
-        Dim raw As Integer = CInt(dataBuf(0)) * 256 + dataBuf(1)
+        Dim raw As Integer = dataBuf(0) * 256 + dataBuf(1)
         If raw >= 32768 Then
             raw = raw - 65536
         End If

@@ -82,7 +82,7 @@ Module Board
         ElseIf cmd = &H14 Then
             Reply(port, cmd, 0, Raw16(voltageMv))
         ElseIf cmd = &H20 AndAlso len = 2 Then
-            Dim addr As Integer = (CInt(data(0)) * 256 + data(1)) And &HFFE0
+            Dim addr As Integer = (data(0) * 256 + data(1)) And &HFFE0
             Dim line(33) As Byte
             line(0) = CByte(addr >> 8)
             line(1) = CByte(addr And &HFF)
